@@ -161,7 +161,7 @@ Public Class SolidWorksMacro
                     If strArray(0) = "Autorisiert durch" Then
                         strAuthor = strArray(1)
                     End If
-                    If strArray(0) = "Log File Open" Then
+                    If strArray(0) = "Log File öffnen" Then
                         strLogFile = strArray(1)
                     End If
                     If strArray(0) = "STEP erstellen" Then
@@ -1289,7 +1289,7 @@ Public Class SolidWorksMacro
                 Dim message As New System.Text.StringBuilder
                 Dim xcpt As Exception = ex
                 Do Until xcpt Is Nothing
-                    message.AppendLine(String.Format("{0}: {1} (0x{2:X8})", xcpt.GetType().ToString(), xcpt.Message, xcpt.Message))
+                    message.AppendLine(String.Format("{0}: {1} (0x{2:X8})", xcpt.GetType().ToString(), xcpt.Message, xcpt.HResult))
                     message.AppendLine(String.Format("Source = {0}", If(xcpt.Source, "<empty>")))
                     message.AppendLine(String.Format("Stack trace = {0}", If(xcpt.StackTrace, "<empty>")))
                     If Not xcpt.InnerException Is Nothing Then
