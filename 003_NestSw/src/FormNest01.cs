@@ -5,6 +5,67 @@ namespace NestSw {
 
     public partial class FormNest01 : Form
     {
+        private readonly Properties.Settings setTing = Properties.Settings.Default;
+
+        public FormNest01()
+        {
+            InitializeComponent();
+        }
+
+        /// <summary>
+        /// Shows the chosen command's parameters and its three Yes/No flags. A command whose data
+        /// cannot be built leaves the lists empty and the flags unchecked.
+        /// </summary>
+        private void comboBoxCommand_SelectedIndexChanged(object sender, EventArgs e)
+        {
+            listViewParameter.Items.Clear();
+            listViewWert.Items.Clear();
+            Array arrEnum = FunArrEnumWert((string)comboBoxCommand.SelectedItem, 0, "ArrEnum");
+            Array arrTyp = FunArrEnumWert((string)comboBoxCommand.SelectedItem, 0, "ArrTyp");
+            if (arrEnum != null)
+            {
+                foreach (string strParameter in arrEnum)
+                {
+                    listViewParameter.Items.Add(new ListViewItem(strParameter.Split('÷')));
+                }
+            }
+            checkBoxTeil.Checked = arrTyp != null && (string)arrTyp.GetValue(0) == "Yes";
+            checkBoxBaugruppe.Checked = arrTyp != null && (string)arrTyp.GetValue(1) == "Yes";
+            checkBoxZeichnung.Checked = arrTyp != null && (string)arrTyp.GetValue(2) == "Yes";
+        }
+
+        /// <summary>
+        /// Shows the options of the selected parameter; its position is the parameter's number.
+        /// </summary>
+        private void listViewParameter_SelectedIndexChanged(object sender, EventArgs e)
+        {
+            listViewWert.Items.Clear();
+            if (listViewParameter.SelectedIndices.Count == 0)
+            {
+                return;
+            }
+            Array arrWert = FunArrEnumWert((string)comboBoxCommand.SelectedItem, listViewParameter.SelectedIndices[0], "ArrEnumWert");
+            if (arrWert != null)
+            {
+                foreach (string strWert in arrWert)
+                {
+                    listViewWert.Items.Add(new ListViewItem(strWert.Split('÷')));
+                }
+            }
+        }
+
+        /// <summary>
+        /// Puts the chosen option's value into the selected parameter's row.
+        /// </summary>
+        private void listViewWert_SelectedIndexChanged(object sender, EventArgs e)
+        {
+            if (listViewWert.SelectedItems.Count == 0 || listViewParameter.SelectedItems.Count == 0)
+            {
+                return;
+            }
+            listViewParameter.SelectedItems[0].SubItems[1].Text = listViewWert.SelectedItems[0].Text;
+        }
+
         /// <summary>
         /// Builds the option data for one macro command and returns one of three arrays, chosen by
         /// strArrName. "ArrEnum" returns the command's parameters as "name÷default÷note" strings.
@@ -580,7 +641,7 @@ namespace NestSw {
                         arrTemp_eA[11] = "5÷0~0÷ nicht aktualisieren";
                         arrTemp_eA[12] = "6÷1÷ Anzeigestatus 1 Aktiv";
                         arrTemp_eA[13] = "6÷2÷ Anzeigestatus 2 Aktiv";
-                        arrTemp_eA[14] = "6÷2÷ Anzeigestatus 2 Aktiv";
+                        arrTemp_eA[14] = "6÷3÷ Anzeigestatus 3 Aktiv";
                         arrTemp_eA[15] = "7÷0~0÷ nicht aktualisieren";
                         arrTemp_eA[16] = "7÷Anzeigestatus1÷ .";
                         arrTemp_eA[17] = "7÷ajakuljoutlookde÷ .";
