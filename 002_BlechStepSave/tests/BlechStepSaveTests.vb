@@ -111,4 +111,9 @@ Public Class BlechStepSaveTests
         Assert.Equal(LogWritten, File.Exists(log) AndAlso File.ReadAllText(log).Contains("Benutzerdefinierte Eigenschaften Teileart"))
     End Sub
 
+    <Fact>
+    Public Sub ReturnsTheHResultOfWhatStoppedIt()
+        Assert.Contains("(0x80004003)", New SolidWorksMacro().Execute(""))
+    End Sub
+
 End Class
