@@ -55,7 +55,7 @@ namespace NestSw {
         }
 
         /// <summary>
-        /// Puts the chosen option's value into the selected parameter's row.
+        /// Puts the chosen option's value into the selected parameter's row and redraws the list.
         /// </summary>
         private void listViewWert_SelectedIndexChanged(object sender, EventArgs e)
         {
@@ -64,6 +64,7 @@ namespace NestSw {
                 return;
             }
             listViewParameter.SelectedItems[0].SubItems[1].Text = listViewWert.SelectedItems[0].Text;
+            listViewParameter.Invalidate();
         }
 
         /// <summary>
