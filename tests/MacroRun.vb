@@ -8,9 +8,12 @@ Imports Xunit
 
 Public Module MacroRun
 
-    ''' <summary>Writes the macro's settings file where it reads it: "key÷value" lines, each ended by "÷ .".</summary>
-    Public Sub WriteSettings(FileName As String, Lines As IEnumerable(Of String))
-        File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, FileName), Lines.Select(Function(l) l & "÷ ."))
+    ''' <summary>Writes the macro's settings file where it reads it: the "key÷value" lines of Defaults,
+    ''' each "key÷value" of Changes in place of the key's line (a bare key drops it), each ended by "÷ .".</summary>
+    Public Sub WriteSettings(FileName As String, Defaults As String(), Changes As String())
+        Dim keys = Changes.Select(Function(c) c.Split("÷"c)(0))
+        Dim lines = Defaults.Where(Function(d) Not keys.Contains(d.Split("÷"c)(0))).Concat(Changes.Where(Function(c) c.Contains("÷")))
+        File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, FileName), lines.Select(Function(l) l & "÷ ."))
     End Sub
 
     ''' <summary>Writes the document into a new folder and gives its path.</summary>

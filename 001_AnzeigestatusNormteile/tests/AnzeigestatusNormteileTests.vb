@@ -11,10 +11,8 @@ Public Class AnzeigestatusNormteileTests
         "Anzeigestatus 1÷normal", "Anzeigestatus 2÷ohne normteile muster", "Anzeigestatus 3÷ohne normteile",
         "Anzeigestatus Aktiv÷3", "Anzeigestatus Teile÷Teilestatus", "Autorisiert durch÷EspDate"}
 
-    ''' <summary>The defaults with each "key÷value" of Changes in place of the key's line; a bare key drops it.</summary>
     Private Shared Sub Settings(ParamArray Changes As String())
-        Dim keys = Changes.Select(Function(c) c.Split("÷"c)(0))
-        WriteSettings("AnzeigestatusNormteile.txt", Defaults.Where(Function(d) Not keys.Contains(d.Split("÷"c)(0))).Concat(Changes.Where(Function(c) c.Contains("÷"))))
+        WriteSettings("AnzeigestatusNormteile.txt", Defaults, Changes)
         File.Delete(LogFile)
     End Sub
 

@@ -47,11 +47,9 @@ Public Class BlechStepSaveTests
             <Vertex Name="V2" Faces="Lasche-Seite1 Lasche Lasche-Seite2"/>
         </Document>
 
-    ''' <summary>Writes the settings (each "key÷value" of Changes in place of the key's default; a
-    ''' bare key drops it), opens the document (read-only when Options has bit 2), runs the macro.</summary>
+    ''' <summary>Writes the settings with Changes, opens the document (read-only when Options has bit 2), runs the macro.</summary>
     Private Shared Function RunOn(FileName As String, Document As XElement, Options As Integer, ParamArray Changes As String()) As (Path As String, Messages As List(Of String))
-        Dim keys = Changes.Select(Function(c) c.Split("÷"c)(0))
-        WriteSettings("BlechStepSave.txt", Defaults.Where(Function(d) Not keys.Contains(d.Split("÷"c)(0))).Concat(Changes.Where(Function(c) c.Contains("÷"))))
+        WriteSettings("BlechStepSave.txt", Defaults, Changes)
         Dim app As New SldWorks
         Dim docPath = WriteDocument(FileName, Document)
         app.OpenDoc6(docPath, 1, Options, "", 0, 0)
