@@ -14,7 +14,7 @@ Namespace SolidWorks.StandIn
     Public Class SldWorks
         Implements ISldWorks, MathUtility
 
-        Public ReadOnly Documents As New List(Of ModelDoc)
+        Private ReadOnly Documents As New List(Of ModelDoc)
         Private Active As ModelDoc
 
         Public ReadOnly Property ActiveDoc As Object Implements ISldWorks.ActiveDoc
@@ -270,6 +270,7 @@ Namespace SolidWorks.StandIn
             End Get
         End Property
 
+        ''' <summary>The stored value and its resolved value (the value itself when none is stored); empty and False when absent.</summary>
         Private Function Get4(FieldName As String, UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean Implements ICustomPropertyManager.Get4
             Dim prop = If(Properties.Find(Function(p) p.Name = FieldName), New CustomProperty With {.Value = "", .Resolved = ""})
             ValOut = prop.Value
