@@ -25,9 +25,10 @@ Namespace SolidWorks.StandIn
 
         ''' <summary>The open document with this path, else the one loaded from its file; Options bit 2 opens it read-only.</summary>
         Public Function OpenDoc6(FileName As String, Type As Integer, Options As Integer, Configuration As String, ByRef Errors As Integer, ByRef Warnings As Integer) As Object Implements ISldWorks.OpenDoc6
-            Dim doc = Documents.Find(Function(d) String.Equals(d.Path, FullPath(FileName), StringComparison.OrdinalIgnoreCase))
+            Dim fullName = FullPath(FileName)
+            Dim doc = Documents.Find(Function(d) String.Equals(d.Path, fullName, StringComparison.OrdinalIgnoreCase))
             If doc Is Nothing Then
-                If Not File.Exists(FullPath(FileName)) Then
+                If Not File.Exists(fullName) Then
                     Errors = 1
                     Return Nothing
                 End If
@@ -54,8 +55,9 @@ Namespace SolidWorks.StandIn
 
         ''' <summary>The open document whose path, file name or file name without extension is Name.</summary>
         Private Function FindByName(Name As String) As ModelDoc
+            Dim names = {Name, FullPath(Name)}
             Return Documents.Find(Function(d) {d.Path, Path.GetFileName(d.Path), Path.GetFileNameWithoutExtension(d.Path)}.Any(
-                Function(n) String.Equals(n, FullPath(Name), StringComparison.OrdinalIgnoreCase) OrElse String.Equals(n, Name, StringComparison.OrdinalIgnoreCase)))
+                Function(n) names.Contains(n, StringComparer.OrdinalIgnoreCase)))
         End Function
 
         Public Function GetMathUtility() As Object Implements ISldWorks.GetMathUtility
@@ -127,10 +129,11 @@ Namespace SolidWorks.StandIn
 
         Public Shared Function Load(FileName As String) As ModelDoc
             Dim doc As ModelDoc
-            Using reader As New StreamReader(SldWorks.FullPath(FileName))
+            Dim fullName = SldWorks.FullPath(FileName)
+            Using reader As New StreamReader(fullName)
                 doc = CType(Serializer.Deserialize(reader), ModelDoc)
             End Using
-            doc.Path = SldWorks.FullPath(FileName)
+            doc.Path = fullName
             doc.Link()
             Return doc
         End Function
