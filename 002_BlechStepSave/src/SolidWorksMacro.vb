@@ -265,7 +265,6 @@ Public Class SolidWorksMacro
             Dim dblBlechDicke As Double = 0
             Dim strOneBendName(0) As String
             Dim intOneBend As Integer = -1
-            Dim index As Integer = -1
             Dim strFeatNameArr(0) As String
             Dim fceFeaturePlanas(0) As Entity
             Dim dblPlaneVect(2, 0) As Double
@@ -385,6 +384,11 @@ Public Class SolidWorksMacro
                                 ReDim Preserve fceFeaturePlanas(intOneBend)
                                 fceFeaturePlanas(intOneBend) = SwFeature
                                 strFeatNameArr(intOneBend) = feaFeat.Name
+                                ' BolFeatChamferFillet reads strOneBendName(i) together with column
+                                ' i of dblPlaneVect, so each flange's name is stored with its own
+                                ' normal. An edge flange's bend replaces it below.
+                                ReDim Preserve strOneBendName(intOneBend)
+                                strOneBendName(intOneBend) = feaFeat.Name
 
                                 swXform = swPlaneRef.Transform
 
@@ -433,19 +437,8 @@ Public Class SolidWorksMacro
                             Dim swBaseFlangeFeatureData As IBaseFlangeFeatureData
                             swBaseFlangeFeatureData = feaFeat.IGetDefinition
                             dblBlechDicke = swBaseFlangeFeatureData.Thickness
-
-                            ' BolFeatChamferFillet reads strOneBendName(i) together with column i
-                            ' of dblPlaneVect, so both arrays have to be filled in the same order
-                            ' for a name to meet its own normal.
-                            index = index + 1
-                            ReDim Preserve strOneBendName(index)
-                            strOneBendName(index) = feaFeat.Name
-                        End If
-
-                        If swSubFeat.GetTypeName2 = "OneBend" Then
-                            index = index + 1
-                            ReDim Preserve strOneBendName(index)
-                            strOneBendName(index) = swSubFeat.Name
+                        ElseIf swSubFeat.GetTypeName2 = "OneBend" Then
+                            strOneBendName(intOneBend) = swSubFeat.Name
                         End If
 
                         swSubFeat = swSubFeat.GetNextSubFeature()
@@ -728,8 +721,8 @@ Public Class SolidWorksMacro
                         vStPt = swVertex.GetAdjacentFaces
                         ' The start vertex is expected to touch at least three faces, and the
                         ' largest of the first three is taken as the flange face. A vertex with
-                        ' fewer faces makes the index throw, and the Catch then returns False
-                        ' without redefining the feature.
+                        ' fewer faces makes the index throw, and the Catch then releases the
+                        ' selections and returns False without redefining the feature.
                         swFace = vStPt(0)
                         swFaceB = vStPt(1)
                         If swFaceB.GetArea > swFace.GetArea Then
@@ -854,6 +847,8 @@ Public Class SolidWorksMacro
             IswModel.ForceRebuild3(True)
 
         Catch exc As Exception
+            If Not IsNothing(feaChamfer) Then feaChamfer.ReleaseSelectionAccess()
+            If Not IsNothing(sfFillet) Then sfFillet.ReleaseSelectionAccess()
             BolFeatChamferFillet = False
             Exit Function
         End Try

@@ -93,6 +93,32 @@ Public Class BlechStepSaveTests
         Assert.False(File.Exists(Path.Combine(folder, "Blech1_Step.STEP")))
     End Sub
 
+    ''' <summary>The sheet with a bend in the base flange, with the edge flange's faces made by the
+    ''' flange itself (no bend), or with a start vertex of the fillet that meets only two faces.</summary>
+    <Theory>
+    <InlineData("BaseFlangeBend", "K4")>
+    <InlineData("EdgeFlangeWithoutBend", "K4")>
+    <InlineData("VertexOfTwoFaces", "K4 K5")>
+    Public Sub MatchesEachFlangeToItsPlaneAndReleasesTheFillet(Change As String, FilletEdges As String)
+        Dim sheet = New XElement(BlechStepSaveTests.Sheet)
+        Select Case Change
+            Case "BaseFlangeBend"
+                sheet.<Feature>.Single(Function(f) f.@Name = "Blech").Add(<Feature Name="Biegung0" Type="OneBend"/>)
+            Case "EdgeFlangeWithoutBend"
+                sheet...<Feature>.Single(Function(f) f.@Name = "Biegung1").Remove()
+                sheet.<Face>.Where(Function(f) f.@Feature = "Biegung1").ToList().ForEach(Sub(f) f.@Feature = "Kante-Lasche1")
+            Case "VertexOfTwoFaces"
+                sheet.<Vertex>.Single(Function(v) v.@Name = "V2").@Faces = "Lasche-Seite1 Lasche"
+        End Select
+        Dim run = RunOn("Blech1.SLDPRT", sheet, 3)
+        Dim saved = ModelDoc.Load(Path.Combine(Path.GetDirectoryName(run.Path), "Neutralformate", "Blech1_Part.SLDPRT"))
+
+        Assert.Empty(run.Messages)
+        Assert.Equal({"K1"}, Feature(saved, "Fase1").EdgeNames)
+        Assert.Equal(FilletEdges.Split(" "c), Feature(saved, "Verrundung1").EdgeNames)
+        Assert.Null(saved.RolledBackTo)
+    End Sub
+
     <Theory>
     <InlineData("Sheet", 1, "", "Option schreibgeschütz = True", False)>
     <InlineData("Assembly", 3, "", "Nur für Teile!", False)>

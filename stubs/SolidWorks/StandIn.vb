@@ -123,6 +123,8 @@ Namespace SolidWorks.StandIn
         <XmlElement("Face")> Public Faces As New List(Of DocFace)
         <XmlElement("Edge")> Public Edges As New List(Of DocEdge)
         <XmlElement("Vertex")> Public Vertices As New List(Of DocVertex)
+        ''' <summary>The feature whose selections are accessed: the model stays rolled back to it until they are released.</summary>
+        <XmlAttribute> Public RolledBackTo As String
         <XmlIgnore> Public Path As String
         <XmlIgnore> Public [ReadOnly] As Boolean
         Private ReadOnly Selection As New List(Of Component)
@@ -469,7 +471,7 @@ Namespace SolidWorks.StandIn
                     data.Feature = Me
                     Return data
                 Case "Chamfer", "Fillet"
-                    Return New EdgeFeatureData With {.Edges = ModelDoc.Named(Doc.Edges, EdgeNames)}
+                    Return New EdgeFeatureData With {.Edges = ModelDoc.Named(Doc.Edges, EdgeNames), .Feature = Me}
                 Case "SMBaseFlange", "RefPlane"
                     Return Me
             End Select
@@ -619,6 +621,7 @@ Namespace SolidWorks.StandIn
         Implements ChamferFeatureData2, SimpleFilletFeatureData2
 
         Public Property Edges As Object Implements ChamferFeatureData2.Edges, SimpleFilletFeatureData2.Edges
+        <XmlIgnore> Public Feature As DocFeature
 
         Private Function GetEdgeCount() As Integer Implements ChamferFeatureData2.GetEdgeCount, SimpleFilletFeatureData2.GetEdgeCount
             Return CType(Edges, IEnumerable).OfType(Of DocEdge).Count()
@@ -648,10 +651,12 @@ Namespace SolidWorks.StandIn
         End Property
 
         Private Function AccessSelections(TopDoc As Object, Component As Object) As Boolean Implements ChamferFeatureData2.AccessSelections, SimpleFilletFeatureData2.AccessSelections
+            Feature.Doc.RolledBackTo = Feature.Name
             Return True
         End Function
 
         Private Sub ReleaseSelectionAccess() Implements ChamferFeatureData2.ReleaseSelectionAccess, SimpleFilletFeatureData2.ReleaseSelectionAccess
+            Feature.Doc.RolledBackTo = Nothing
         End Sub
     End Class
 
