@@ -124,6 +124,7 @@ Public Class SolidWorksMacro
     ''' into the export folder, and logs each step. Any exception shows a message and ends the run.
     ''' </summary>
     Sub Main()
+        Dim swA As System.IO.StreamWriter = Nothing
         Try
 
             Dim strFilePath As String
@@ -292,7 +293,7 @@ Public Class SolidWorksMacro
             strTeileNameStep = strExportOrdner & "Log -  " & strTeileNameStep & ".txt"
             ' File.Create overwrites a log left by an earlier run on the same part.
             Dim fsLogFile = System.IO.File.Create(strTeileNameStep)
-            Dim swA As New System.IO.StreamWriter(fsLogFile, System.Text.Encoding.UTF8)
+            swA = New System.IO.StreamWriter(fsLogFile, System.Text.Encoding.UTF8)
             Dim strFeatTypeName As String
 
             swA.WriteLine("Benutzerdefinierte Eigenschaften Teileart: " & strDispNameBenutz)
@@ -545,6 +546,7 @@ Public Class SolidWorksMacro
                 TxtOpen(strTeileNameStep)
             End If
         Catch exc As Exception
+            If Not IsNothing(swA) Then swA.Close()
             MsgBox("StepGewSave:   " & exc.Message)
             Exit Sub
         End Try
