@@ -922,13 +922,12 @@ namespace NestSw {
                         arrTemp_eA[3] = "1÷False ÷ PDF 2D nicht  speichern";
                         break;
 
-                    // This case assigns no option rows. arrTemp_eA keeps its initial single null
-                    // element.
                     case "Modelldokumentart":
                         arrTemp_fA = new string[] { "Yes", "Yes", "No" };
                         arrTemp = new string[2];
-                        arrTemp[0] = "Eigenschaften -x-÷ .";
+                        arrTemp[0] = "Eigenschaften÷-x-÷ .";
                         arrTemp[1] = "Eigenschaften Blechdicke÷-x-÷ .";
+                        arrTemp_eA = new string[] { "0÷-x-÷ Text unten schreiben um zu ändern", "1÷-x-÷ Text unten schreiben um zu ändern" };
                         break;
 
                     case "Stückliste mit Ansichten verbinden":

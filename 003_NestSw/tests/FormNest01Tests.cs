@@ -75,15 +75,19 @@ namespace NestSw.Tests {
         }
 
         [Fact]
-        public void ShowsNothingForACommandWhoseDataCannotBeBuilt()
+        public void ReplacesTheListsWhenAnotherCommandIsChosen()
         {
             using (var form = Choose("BlechStepSave"))
             {
-                Control<ListView>(form, "listViewParameter").Items[0].Selected = true;
+                var parameters = Control<ListView>(form, "listViewParameter");
+                parameters.Items[0].Selected = true;
                 Control<ComboBox>(form, "comboBoxCommand").SelectedItem = "Modelldokumentart";
-                Assert.Empty(Control<ListView>(form, "listViewParameter").Items);
+                Assert.Equal(new[] { "Eigenschaften", "-x-", " ." }, Row(parameters, 0));
                 Assert.Empty(Control<ListView>(form, "listViewWert").Items);
-                Assert.Equal(new[] { false, false, false }, Flags(form));
+                Assert.Equal(new[] { true, true, false }, Flags(form));
+
+                parameters.Items[1].Selected = true;
+                Assert.Equal(new[] { "-x-", " Text unten schreiben um zu ändern" }, Row(Control<ListView>(form, "listViewWert"), 0));
             }
         }
     }
