@@ -714,7 +714,7 @@ namespace NestSw {
                         arrTemp_eA[24] = "4÷Vergr÷ Blattmaßstab  vergrößern";
                         arrTemp_eA[25] = "4÷Verkl÷ Blattmaßstab verkleinern";
                         arrTemp_eA[26] = "5÷True÷ Automatisch vergrößern oder verkleinern (Benutzerdefinierter Maßstab)";
-                        arrTemp_eA[27] = "5÷Fals ÷ Ansichtmaßstab nicht anpassen (Benutzerdefinierter Maßstab)";
+                        arrTemp_eA[27] = "5÷False÷ Ansichtmaßstab nicht anpassen (Benutzerdefinierter Maßstab)";
                         arrTemp_eA[28] = "5÷Vergr÷ Ansichtmaßstab  vergrößern (Benutzerdefinierter Maßstab)";
                         arrTemp_eA[29] = "5÷Verkl÷ Ansichtmaßstab verkleinern (Benutzerdefinierter Maßstab)";
                         break;
