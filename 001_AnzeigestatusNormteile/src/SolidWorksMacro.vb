@@ -115,7 +115,7 @@ Public Class SolidWorksMacro
         Dim strApplPath, strLogFile, strErstellePath As String
         Dim intSucRet As Integer
         Dim bolSucRet As Boolean
-
+        Dim objTxtFile As System.IO.StreamReader = Nothing
 
         Try   'to prevent error message box
             strApplPath = My.Application.Info.DirectoryPath  'App directory path
@@ -132,7 +132,7 @@ Public Class SolidWorksMacro
             ReDim arrWert(0)
             i = -1
             If System.IO.File.Exists(strErstellePath) Then
-                Dim objTxtFile As New System.IO.StreamReader(strErstellePath)
+                objTxtFile = New System.IO.StreamReader(strErstellePath)
                 Dim strGelesen As String
                 Do While objTxtFile.Peek <> -1  'markiert das Ende einer Datei mit einem Wert von -1
                     i += 1                      'adding 1 to i from -1 get 0 (first array element)
@@ -141,7 +141,7 @@ Public Class SolidWorksMacro
                     strGelesen = objTxtFile.ReadLine & vbNewLine
                     ' The appended vbNewLine stays in the last field, so a value comes out without
                     ' it only when another ÷ follows it on the line. A line with no ÷ has no field
-                    ' 1 and throws, which ends the macro through the outer Catch.
+                    ' 1 and throws, which ends the macro through the outer Catch; it closes the file.
                     struSplit = Split(strGelesen, "÷")  'viele Zeichen: alt+0247+alt+0247+alt+0215+alt+0215
                     arrGrundWert(i) = struSplit(0)    'the first value (grundwert)
                     arrWert(i) = struSplit(1)  'the second (result) value    vbNewLine
@@ -595,7 +595,7 @@ Public Class SolidWorksMacro
             End If
             sw.Close()
         Catch ex As Exception
-
+            If Not IsNothing(objTxtFile) Then objTxtFile.Close()
             MsgBox("AnzeigestatusNormteile:   " & ex.Message)
         End Try
     End Sub
