@@ -116,6 +116,7 @@ Public Class SolidWorksMacro
         Dim intSucRet As Integer
         Dim bolSucRet As Boolean
         Dim objTxtFile As System.IO.StreamReader = Nothing
+        Dim sw As StreamWriter = Nothing
 
         Try   'to prevent error message box
             strApplPath = My.Application.Info.DirectoryPath  'App directory path
@@ -304,7 +305,7 @@ Public Class SolidWorksMacro
 
             ' File.Create overwrites the log of the previous run.
             Dim myFileStream As FileStream = File.Create(strLogFile)
-            Dim sw As StreamWriter = New StreamWriter(myFileStream, Encoding.UTF8) '(System.Text.Encoding.UTF8)
+            sw = New StreamWriter(myFileStream, Encoding.UTF8) '(System.Text.Encoding.UTF8)
             sw.WriteLine("Zeichnung Erstellen: ")
             sw.WriteLine("Andere Anzeigestatus löschen: " & strErstellen)
             sw.WriteLine("Unterbaugruppe bearbeiten: " & strUAstr)
@@ -596,6 +597,7 @@ Public Class SolidWorksMacro
             sw.Close()
         Catch ex As Exception
             If Not IsNothing(objTxtFile) Then objTxtFile.Close()
+            If Not IsNothing(sw) Then sw.Close()
             MsgBox("AnzeigestatusNormteile:   " & ex.Message)
         End Try
     End Sub
