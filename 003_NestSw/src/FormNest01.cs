@@ -115,9 +115,9 @@ namespace NestSw {
                     // the option list labels "Farbe Entfernen".
                     case "Bohrungsassistent Farbe":
                         arrTemp_fA = new string[] { "Yes", "Yes", "No" };
-                        // The 71 entries are parameters 0 to 70. The colour loop below runs num4
-                        // from 0 to 70 for exactly this count, so adding or removing a hole type
-                        // means changing that loop bound and the 1278 size together.
+                        // The 71 entries are parameters 0 to 70. The colour loop below runs
+                        // intBohrungstyp from 0 to 70 for exactly this count, so adding or removing
+                        // a hole type means changing that loop bound and the 1278 size together.
                         arrTemp = new string[71];
                         arrTemp[0] = "10 - Stirnsenkung Bohrung Blind÷255.000.255÷ .";
                         arrTemp[1] = "11 - Stirnsenkung Bohrung Blind Senke Mitte÷255.000.255÷ .";
@@ -197,57 +197,57 @@ namespace NestSw {
                         // Each parameter has 18 colour choices, so 18 × 71 parameters = 1278
                         // slots.
                         arrTemp_eA = new string[1278];
-                        int v, num4 = 0;
+                        int intSlot, intBohrungstyp = 0;
                         do
                         {
-                            // The block for parameter num4 starts at 18 × num4. For example, num4
-                            // = 2 fills slots 36 to 53. The 18 assignments that follow must stay
-                            // 18, or the blocks overlap or leave null slots, and a null slot makes
-                            // the Split below throw.
-                            v = checked(18 * num4);
-                            v = checked(v + 0);
+                            // The block for parameter intBohrungstyp starts at
+                            // 18 × intBohrungstyp. For example, intBohrungstyp = 2 fills slots 36
+                            // to 53. The 18 assignments that follow must stay 18, or the blocks
+                            // overlap or leave null slots, and a null slot makes the Split below
+                            // throw.
+                            intSlot = 18 * intBohrungstyp;
                             // "0~0" is the value the option lists label as leaving the current
                             // setting unchanged.
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷0~0÷ Farbe nicht Ändern";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷-1.-1.-1÷ Farbe Entfernen";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷175.255.175÷ Olivegrün";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.175.175÷ Rosa";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷095.000.000÷ Rotbraun";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.190.070÷ Honiggelb";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷095.095.175÷ Blau 1";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷095.000.095÷ Lila";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷000.000.255÷ Blau";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷000.000.095÷ Dunkelblau";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.255.000÷ Gelb";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.175.000÷ Orange 1";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.095.000÷ Orange 2";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.000.255÷ Magente";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷000.175.175÷ Cyan";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷000.127.255÷ Hellblau";
-                            v = checked(v + 1);
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷255.255.255÷ Weis";
-                            v = checked(v + 1);
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷0~0÷ Farbe nicht Ändern";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷-1.-1.-1÷ Farbe Entfernen";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷175.255.175÷ Olivegrün";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.175.175÷ Rosa";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷095.000.000÷ Rotbraun";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.190.070÷ Honiggelb";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷095.095.175÷ Blau 1";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷095.000.095÷ Lila";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷000.000.255÷ Blau";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷000.000.095÷ Dunkelblau";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.255.000÷ Gelb";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.175.000÷ Orange 1";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.095.000÷ Orange 2";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.000.255÷ Magente";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷000.175.175÷ Cyan";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷000.127.255÷ Hellblau";
+                            intSlot++;
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷255.255.255÷ Weis";
+                            intSlot++;
                             // This is the 18th entry of the block, at offset 17. A zero triple
                             // sits beside a label that names the RGB range.
-                            arrTemp_eA[v] = Conversions.ToString(num4) + "÷000.000.000÷ Rot-Grün-Blau (0-255)";
-                            num4 = checked(num4 + 1);
+                            arrTemp_eA[intSlot] = intBohrungstyp + "÷000.000.000÷ Rot-Grün-Blau (0-255)";
+                            intBohrungstyp++;
                         }
-                        while (num4 <= 70);
+                        while (intBohrungstyp <= 70);
                         break;
 
                     // There are 20 parameters. Parameter 0 is a placeholder, and parameters 1 to
@@ -283,22 +283,23 @@ namespace NestSw {
                         arrTemp_eA[1] = "0÷Ohne Bedeutung÷.";
                         arrTemp_eA[2] = "0÷Ohne Bedeutung÷.";
 
-                        // CopyArray keeps slots 0 to 2 and extends the array to 60 = 3 × 20, one
-                        // group of three for each parameter.
-                        arrTemp_eA = (string[])Utils.CopyArray(arrTemp_eA, new string[60]);
+                        // Array.Resize keeps slots 0 to 2 and extends the array to 60 = 3 × 20,
+                        // one group of three for each parameter.
+                        Array.Resize(ref arrTemp_eA, 60);
                         // Starting at 1 keeps the loop from overwriting parameter 0's placeholder
                         // rows in slots 0 to 2.
-                        int num5 = 1;
+                        int intAnmerkung = 1;
                         do
                         {
-                            // Group num5 occupies slots 3·num5 to 3·num5+2. For example, num5 = 19
-                            // fills 57 to 59, the last slot of the 60.
-                            arrTemp_eA[checked(3 * num5)] = Conversions.ToString(num5) + "÷False÷ nicht löschen";
-                            arrTemp_eA[checked(3 * num5 + 1)] = Conversions.ToString(num5) + "÷True÷ alle löschen";
-                            arrTemp_eA[checked(3 * num5 + 2)] = Conversions.ToString(num5) + "÷Ungebundene÷ Nur ungebundene löschen";
-                            num5 = checked(num5 + 1);
+                            // Group intAnmerkung occupies slots 3·intAnmerkung to
+                            // 3·intAnmerkung+2. For example, intAnmerkung = 19 fills 57 to 59, the
+                            // last slot of the 60.
+                            arrTemp_eA[3 * intAnmerkung] = intAnmerkung + "÷False÷ nicht löschen";
+                            arrTemp_eA[3 * intAnmerkung + 1] = intAnmerkung + "÷True÷ alle löschen";
+                            arrTemp_eA[3 * intAnmerkung + 2] = intAnmerkung + "÷Ungebundene÷ Nur ungebundene löschen";
+                            intAnmerkung++;
                         }
-                        while (num5 <= 19);
+                        while (intAnmerkung <= 19);
                         break;
 
                     case "Ansicht Tangentiale Kante":
@@ -755,17 +756,17 @@ namespace NestSw {
 
                         // 27 parameters × 3 choices = 81 slots.
                         arrTemp_eA = new string[81];
-                        int num6 = 0;
+                        int intElement = 0;
                         do
                         {
-                            // Each parameter num6 gets slots 3·num6 to 3·num6+2. For example, num6
-                            // = 26 fills 78 to 80.
-                            arrTemp_eA[checked(3 * num6)] = Conversions.ToString(num6) + "÷0~0÷ nicht aktualisieren";
-                            arrTemp_eA[checked(3 * num6 + 1)] = Conversions.ToString(num6) + "÷True÷ einblenden";
-                            arrTemp_eA[checked(3 * num6 + 2)] = Conversions.ToString(num6) + "÷False÷ ausblenden";
-                            num6 = checked(num6 + 1);
+                            // Each parameter intElement gets slots 3·intElement to
+                            // 3·intElement+2. For example, intElement = 26 fills 78 to 80.
+                            arrTemp_eA[3 * intElement] = intElement + "÷0~0÷ nicht aktualisieren";
+                            arrTemp_eA[3 * intElement + 1] = intElement + "÷True÷ einblenden";
+                            arrTemp_eA[3 * intElement + 2] = intElement + "÷False÷ ausblenden";
+                            intElement++;
                         }
-                        while (num6 <= 26);
+                        while (intElement <= 26);
                         break;
 
                     case "Dokument Einblenden Alles":
@@ -1153,16 +1154,16 @@ namespace NestSw {
                 set = null;
                 i = -1;
                 int k = arrTemp.GetUpperBound(0);
-                for (int j = 0; j <= k; j = checked(j + 1))
+                for (int j = 0; j <= k; j++)
                 {
                     // Every parameter entry needs at least three ÷-separated fields. With fewer,
                     // reading arrTemp2[2] throws, and the catch makes the whole call return null.
                     arrTemp2 = arrTemp[j].Split('÷');
-                    i = checked(i + 1);
-                    // CopyArray copies the existing elements into an array one longer. It also
+                    i++;
+                    // Array.Resize copies the existing elements into an array one longer. It also
                     // accepts the initial null, so after the loop set has exactly one element per
                     // parameter.
-                    set = (string[])Utils.CopyArray(set, new string[checked(i + 1)]);
+                    Array.Resize(ref set, i + 1);
                     // Fields beyond the third are dropped. The output is always
                     // "name÷default÷note".
                     set[i] = arrTemp2[0]
@@ -1177,7 +1178,7 @@ namespace NestSw {
                 string[] setE = null;
                 i = -1;
                 int ke = arrTemp_eA.GetUpperBound(0);
-                for (int je = 0; je <= ke; je = checked(je + 1))
+                for (int je = 0; je <= ke; je++)
                 {
                     // A null row or one with fewer than three fields throws on this line or the
                     // next read. That sends control to the catch and a null return.
@@ -1187,8 +1188,8 @@ namespace NestSw {
                     // matches intEnum 3.
                     if (intEnum == Conversions.ToDouble(arrTemp1[0]))
                     {
-                        i = checked(i + 1);
-                        setE = (string[])Utils.CopyArray(setE, new string[checked(i + 1)]);
+                        i++;
+                        Array.Resize(ref setE, i + 1);
                         // Only the value and the label survive. Any third or later field after the
                         // parameter number is discarded.
                         setE[i] = arrTemp1[1]
@@ -1222,13 +1223,9 @@ namespace NestSw {
                         }
                 }
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                // The exception is recorded and immediately cleared in the VB project error state.
                 // The caller sees only the null return value.
-                ProjectData.SetProjectError(ex);
-                Exception exception = ex;
-                ProjectData.ClearProjectError();
             }
 
             // The result is non-null only when the command is known, both tables parse, and
