@@ -130,11 +130,11 @@ Public Class SolidWorksMacro
             Dim strFilePath As String
             Dim strMakroDir As String = My.Application.Info.DirectoryPath
             strFilePath = strMakroDir & "\BlechStepSave.txt"
-            Dim strPass As String = "MyPass"
+            Dim strSchreibgeschuetzt As String = "MyPass"
             Dim strExportOrdner As String = "-x-"
-            Dim strTitle As String = "-x-"
+            Dim strExportUnterordner As String = "-x-"
             Dim strAuthor As String = "-x-"
-            Dim strLogFile As String = "-x-"
+            Dim strLogFileOpen As String = "-x-"
             Dim strPartOpen As String = "-x-"
             Dim strWizHoleFeat As String = "False"
             Dim strStepSave As String = "-x-"
@@ -151,28 +151,25 @@ Public Class SolidWorksMacro
                     strLine = swmyStreamReader.ReadLine() & vbCrLf
                     Dim strArray() As String = Split(strLine, "÷")
                     If strArray(0) = "Dokument muss schreibgeschützt sein" Then
-                        strPass = strArray(1)
+                        strSchreibgeschuetzt = strArray(1)
                     End If
                     If strArray(0) = "Export Ordner" Then
                         strExportOrdner = strArray(1)
                     End If
                     If strArray(0) = "Export Unterordner" Then
-                        strTitle = strArray(1)
+                        strExportUnterordner = strArray(1)
                     End If
                     If strArray(0) = "Autorisiert durch" Then
                         strAuthor = strArray(1)
                     End If
                     If strArray(0) = "Log File öffnen" Then
-                        strLogFile = strArray(1)
+                        strLogFileOpen = strArray(1)
                     End If
                     If strArray(0) = "STEP erstellen" Then
                         strStepSave = strArray(1)
                     End If
                     If strArray(0) = "Neues Teil öffnen" Then
                         strPartOpen = strArray(1)
-                    End If
-                    If strArray(0) = "WizardHoleFeatureData in Log File" Then
-                        strWizHoleFeat = strArray(1)
                     End If
                     If strArray(0) = "WizardHoleFeatureData in Log File" Then
                         strWizHoleFeat = strArray(1)
@@ -221,7 +218,7 @@ Public Class SolidWorksMacro
             End If
             ' Unless this setting is "False", the part must be open read-only. The changes below
             ' are then written only to the copies saved later.
-            If strPass <> "False" Then
+            If strSchreibgeschuetzt <> "False" Then
                 If IswModel.IsOpenedReadOnly() = False Then
                     Dim intdialogresult As Integer = MsgBox("Option schreibgeschütz = True", MsgBoxStyle.OkCancel, 2)
                     Exit Sub
@@ -229,27 +226,27 @@ Public Class SolidWorksMacro
             End If
             Dim intDocType As Integer
             intDocType = IswModel.GetType()
-            ' 1 is swDocPART, so assemblies and drawings are refused.
-            If intDocType <> 1 Then
+            ' Assemblies and drawings are refused.
+            If intDocType <> swDocumentTypes_e.swDocPART Then
                 Dim intdialogresult As Integer = MsgBox("Nur für Teile!", MsgBoxStyle.OkCancel, 2)
                 Exit Sub
             End If
             ' Rebuilds the part's folder by joining every path segment except the last;
             ' "C:\A\B\p.SLDPRT" gives "C:\A\B".
             If strExportOrdner = "Dokument Ordner" Then
-                Dim SamlinA() As String = Split(IswModel.GetPathName, "\")
-                strExportOrdner = SamlinA(0)
-                For intdeiA As Integer = 1 To SamlinA.GetUpperBound(0) - 1
-                    strExportOrdner = strExportOrdner & "\" & SamlinA(intdeiA)
-                Next intdeiA
+                Dim strOrdnerArr() As String = Split(IswModel.GetPathName, "\")
+                strExportOrdner = strOrdnerArr(0)
+                For intOrdner As Integer = 1 To strOrdnerArr.GetUpperBound(0) - 1
+                    strExportOrdner = strExportOrdner & "\" & strOrdnerArr(intOrdner)
+                Next intOrdner
             End If
             If strExportOrdner = "Makro Ordner" Then
                 strExportOrdner = strMakroDir
             End If
             ' "0~0" turns the subfolder off. Any other value, including the default "-x-", is
             ' appended as a subfolder.
-            If strTitle <> "0~0" Then
-                strExportOrdner = strExportOrdner & "\" & strTitle 'Unterordner -----
+            If strExportUnterordner <> "0~0" Then
+                strExportOrdner = strExportOrdner & "\" & strExportUnterordner 'Unterordner -----
             End If
             If System.IO.Directory.Exists(strExportOrdner) = False Then
                 ' Create new directory
@@ -286,13 +283,13 @@ Public Class SolidWorksMacro
             Dim TeileArray() As String
             TeileArray = Split(IswModel.GetPathName, "\")
             Dim strTeileName As String = TeileArray(TeileArray.GetUpperBound(0))
-            Dim strTeileNameStep As String = TeileArray(TeileArray.GetUpperBound(0))
+            Dim strLogFilePath As String = TeileArray(TeileArray.GetUpperBound(0))
             ' Drops the last seven characters, the length of ".SLDPRT", so "p.SLDPRT" gives "p". A
             ' name shorter than seven characters makes Left throw.
-            strTeileNameStep = Microsoft.VisualBasic.Left(strTeileNameStep, Microsoft.VisualBasic.Len(strTeileNameStep) - 7) 'Teilenamen ohne Extention
-            strTeileNameStep = strExportOrdner & "Log -  " & strTeileNameStep & ".txt"
+            strLogFilePath = Microsoft.VisualBasic.Left(strLogFilePath, Microsoft.VisualBasic.Len(strLogFilePath) - 7) 'Teilenamen ohne Extention
+            strLogFilePath = strExportOrdner & "Log -  " & strLogFilePath & ".txt"
             ' File.Create overwrites a log left by an earlier run on the same part.
-            Dim fsLogFile = System.IO.File.Create(strTeileNameStep)
+            Dim fsLogFile = System.IO.File.Create(strLogFilePath)
             swA = New System.IO.StreamWriter(fsLogFile, System.Text.Encoding.UTF8)
             Dim strFeatTypeName As String
 
@@ -342,7 +339,7 @@ Public Class SolidWorksMacro
             Dim VectorDaten As Object
             Dim swSubFeat As IFeature
             Dim swSketchA As ISketch
-            Dim ISketchD As Object
+            Dim objRefEntity As Object
             Dim ReferencFace As String
             swA.WriteLine("---")
 
@@ -363,9 +360,9 @@ Public Class SolidWorksMacro
                             ' The sketch must lie on a reference plane. Any other sketch support
                             ' makes the cast or the following calls throw, and Main stops in its
                             ' Catch.
-                            ISketchD = swSketchA.GetReferenceEntity(longi)
+                            objRefEntity = swSketchA.GetReferenceEntity(longi)
 
-                            swPlaneRef = CType(ISketchD, RefPlane)
+                            swPlaneRef = CType(objRefEntity, RefPlane)
                             SwFeature = CType(swPlaneRef, Feature)
                             swPlaneRefData = SwFeature.GetDefinition
                             ' Reference reads are valid only between AccessSelections and
@@ -450,10 +447,10 @@ Public Class SolidWorksMacro
             End While
 
             swA.WriteLine("-")
-            For intdel = 0 To intOneBend
-                swA.WriteLine("strFlangeName(" & intdel & ") = " & strOneBendName(intdel))
+            For intFlange = 0 To intOneBend
+                swA.WriteLine("strFlangeName(" & intFlange & ") = " & strOneBendName(intFlange))
                 swA.WriteLine("---")
-            Next intdel
+            Next intFlange
 
             swA.WriteLine("---------------------------")
             ' Set when any hole, chamfer or fillet was changed. It is only logged and does not
@@ -475,7 +472,7 @@ Public Class SolidWorksMacro
                 End If
 
                 If feaFeat.GetTypeName2 = "Chamfer" Then
-                    If BolFeatChamferFillet(feaChamferFillet:=feaFeat, dblRefMateVect:=dblPlaneVect, swA:=swA, strOneBendName:=strOneBendName, intOneBend:=intOneBend, dblBlechDicke:=dblBlechDicke) = True Then
+                    If BolFeatChamferFillet(feaChamferFillet:=feaFeat, dblPlaneVect:=dblPlaneVect, swA:=swA, strOneBendName:=strOneBendName, intOneBend:=intOneBend, dblBlechDicke:=dblBlechDicke) = True Then
                         bolStepSave = True
                     End If
 
@@ -483,7 +480,7 @@ Public Class SolidWorksMacro
                 End If
 
                 If feaFeat.GetTypeName2 = "Fillet" Then
-                    If BolFeatChamferFillet(feaChamferFillet:=feaFeat, dblRefMateVect:=dblPlaneVect, swA:=swA, strOneBendName:=strOneBendName, intOneBend:=intOneBend, dblBlechDicke:=dblBlechDicke) = True Then
+                    If BolFeatChamferFillet(feaChamferFillet:=feaFeat, dblPlaneVect:=dblPlaneVect, swA:=swA, strOneBendName:=strOneBendName, intOneBend:=intOneBend, dblBlechDicke:=dblBlechDicke) = True Then
                         bolStepSave = True
                     End If
 
@@ -497,9 +494,9 @@ Public Class SolidWorksMacro
             ' stays unchanged.
             Dim strTeileNameOhneExtA() As String = Split(strTeileName, ".")
             strTeileName = strTeileNameOhneExtA(0)
-            For intdelta As Integer = 1 To strTeileNameOhneExtA.GetUpperBound(0) - 1
-                strTeileName = strTeileName & "." & strTeileNameOhneExtA(intdelta)
-            Next intdelta
+            For intNamensteil As Integer = 1 To strTeileNameOhneExtA.GetUpperBound(0) - 1
+                strTeileName = strTeileName & "." & strTeileNameOhneExtA(intNamensteil)
+            Next intNamensteil
             Dim BlechStepFN As String = strExportOrdner & strTeileName & "_Step" & ".STEP" 'Blech Step
             Dim BlechPartFN As String = strExportOrdner & strTeileName & "_Part.SLDPRT" 'Blech Part
 
@@ -529,21 +526,21 @@ Public Class SolidWorksMacro
             Dim lngErr As Long
             IswModel = swApp.ActivateDoc2(strTeileName, False, retval)
             If IswModel Is Nothing Then
-                IswModel = swApp.OpenDoc6(strTeilePath, 1, 1, "", retval, lngErr)
+                IswModel = swApp.OpenDoc6(strTeilePath, swDocumentTypes_e.swDocPART, 1, "", retval, lngErr)
             End If
             ' With "Neues Teil öffnen" set to "True", the saved copy is activated or opened as
             ' well and becomes the document rebuilt below.
             If strPartOpen = "True" Then
                 IswModel = swApp.ActivateDoc2(BlechPartFN, False, retval)
                 If IswModel Is Nothing Then
-                    IswModel = swApp.OpenDoc6(BlechPartFN, 1, 1, "", retval, lngErr)
+                    IswModel = swApp.OpenDoc6(BlechPartFN, swDocumentTypes_e.swDocPART, 1, "", retval, lngErr)
                 End If
             End If
             IswModel.EditRebuild3()
             ' The writer is closed before the log is opened, so its buffered text is on disk.
             swA.Close()
-            If strLogFile = "True" Then
-                TxtOpen(strTeileNameStep)
+            If strLogFileOpen = "True" Then
+                TxtOpen(strLogFilePath)
             End If
         Catch exc As Exception
             If Not IsNothing(swA) Then swA.Close()
@@ -558,12 +555,12 @@ Public Class SolidWorksMacro
     ''' </summary>
     Public Sub TxtOpen(ByVal strFileName As String)
         Try
-            Dim Prozas As New Process
-            Prozas.StartInfo.FileName = strFileName
-            Prozas.StartInfo.UseShellExecute = True
-            Prozas.StartInfo.RedirectStandardOutput = False
-            Prozas.Start()
-            Prozas.Dispose()
+            Dim procTxt As New Process
+            procTxt.StartInfo.FileName = strFileName
+            procTxt.StartInfo.UseShellExecute = True
+            procTxt.StartInfo.RedirectStandardOutput = False
+            procTxt.Start()
+            procTxt.Dispose()
         Catch exc As Exception
             MsgBox("TxtOpen:   " & exc.Message)
         End Try
@@ -621,7 +618,7 @@ Public Class SolidWorksMacro
     ''' </summary>
     Public Function BolFeatChamferFillet(
     ByVal feaChamferFillet As IFeature,
-    ByVal dblRefMateVect(,) As Double,
+    ByVal dblPlaneVect(,) As Double,
     ByVal swA As System.IO.StreamWriter,
     ByVal strOneBendName() As String,
     ByVal intOneBend As Integer,
@@ -629,12 +626,10 @@ Public Class SolidWorksMacro
         BolFeatChamferFillet = False
 
         Dim intZh As Integer = 0
-        Dim intHuelseAnz As Integer = -1
+        Dim intEdgeBleibt As Integer = -1
         swA.WriteLine(" ------------------------------------------------------------------  Sub FeatChamfer: " & feaChamferFillet.Name & "   " & feaChamferFillet.GetTypeName2)
-        Dim bolRadiusBleibt As Boolean
+        Dim bolEdgeBleibt As Boolean
 
-        Dim myModelD As Object
-        myModelD = IswModel
         ' Selection manager to create the SelectData object if necessary:
         Dim selMngr As ISelectionMgr
         selMngr = IswModel.SelectionManager
@@ -693,7 +688,7 @@ Public Class SolidWorksMacro
             Dim dblNormLine() As Double
             Dim lngCurveLng As Long
             Dim lngLineParam As Long
-            Dim intRadiusAct As Integer
+            Dim intFlangeAct As Integer
 
             swA.WriteLine("    intEdgeAnz            = " & intEdgeAnz)
             swA.WriteLine("    intLoopAnz            = " & intLoopAnz)
@@ -709,8 +704,8 @@ Public Class SolidWorksMacro
                 For Each vEdge In ilEdges
                     intZh = intZh + 1
                     swA.WriteLine(intZh)
-                    bolRadiusBleibt = False
-                    intRadiusAct = -1
+                    bolEdgeBleibt = False
+                    intFlangeAct = -1
 
                     swEdge = vEdge
                     swCurve = swEdge.GetCurve
@@ -736,11 +731,11 @@ Public Class SolidWorksMacro
                         End If
 
 
-                        ' Finds the first flange that borders the chosen face. intRadiusAct stays
+                        ' Finds the first flange that borders the chosen face. intFlangeAct stays
                         ' -1 when none does, and such an edge is never kept.
                         For intT = 0 To intOneBend
                             If FeatName(fceFace:=swFace, strFeatName:=strOneBendName(intT)) = True Then
-                                intRadiusAct = intT
+                                intFlangeAct = intT
                                 Exit For
                             End If
                         Next intT
@@ -762,38 +757,38 @@ Public Class SolidWorksMacro
                         dblNormLine(2) = (lngLineParam / 100000)
 
 
-                        If intRadiusAct >= 0 Then swA.WriteLine("strFlangeName: " & strOneBendName(intRadiusAct))
-                        swA.WriteLine("intFlangeAct: " & intRadiusAct)
+                        If intFlangeAct >= 0 Then swA.WriteLine("strFlangeName: " & strOneBendName(intFlangeAct))
+                        swA.WriteLine("intFlangeAct: " & intFlangeAct)
 
 
-                        If intRadiusAct >= 0 Then
+                        If intFlangeAct >= 0 Then
                             ' An edge is kept when it runs along the flange's plane normal, which
                             ' means across the sheet thickness. Both signs are tested because the
                             ' edge direction depends on its orientation.
-                            If dblRefMateVect(0, intRadiusAct) = dblNormLine(0) And dblRefMateVect(1, intRadiusAct) = dblNormLine(1) And dblRefMateVect(2, intRadiusAct) = dblNormLine(2) Then
-                                bolRadiusBleibt = True
+                            If dblPlaneVect(0, intFlangeAct) = dblNormLine(0) And dblPlaneVect(1, intFlangeAct) = dblNormLine(1) And dblPlaneVect(2, intFlangeAct) = dblNormLine(2) Then
+                                bolEdgeBleibt = True
                             End If
 
-                            If bolRadiusBleibt = False Then
-                                If dblRefMateVect(0, intRadiusAct) = -1 * dblNormLine(0) And dblRefMateVect(1, intRadiusAct) = -1 * dblNormLine(1) And dblRefMateVect(2, intRadiusAct) = -1 * dblNormLine(2) Then
-                                    bolRadiusBleibt = True
+                            If bolEdgeBleibt = False Then
+                                If dblPlaneVect(0, intFlangeAct) = -1 * dblNormLine(0) And dblPlaneVect(1, intFlangeAct) = -1 * dblNormLine(1) And dblPlaneVect(2, intFlangeAct) = -1 * dblNormLine(2) Then
+                                    bolEdgeBleibt = True
                                 End If
                             End If
-                            swA.WriteLine("bolEdgeBleibt:                           " & bolRadiusBleibt)
+                            swA.WriteLine("bolEdgeBleibt:                           " & bolEdgeBleibt)
                             swA.WriteLine("dblNormLine:         " & dblNormLine(0) & "  " & dblNormLine(1) & "  " & dblNormLine(2))
-                            swA.WriteLine("dblRefMateVect:      " & dblRefMateVect(0, intRadiusAct) & "  " & dblRefMateVect(1, intRadiusAct) & "  " & dblRefMateVect(2, intRadiusAct))
+                            swA.WriteLine("dblRefMateVect:      " & dblPlaneVect(0, intFlangeAct) & "  " & dblPlaneVect(1, intFlangeAct) & "  " & dblPlaneVect(2, intFlangeAct))
 
                         End If
                         ' Besides the direction, the edge length must equal the sheet thickness
                         ' after rounding to five decimals. With a thickness of 0.002, an edge of
                         ' 0.0020000004 gives 200.00004, rounds to 200 and matches. Any other edge
                         ' is dropped, and the feature is marked for redefinition.
-                        If dblCurveLng = dblBlechDicke And bolRadiusBleibt Then
+                        If dblCurveLng = dblBlechDicke And bolEdgeBleibt Then
 
 
-                            intHuelseAnz = intHuelseAnz + 1
-                            ReDim Preserve swEdgeBleibt(intHuelseAnz)
-                            swEdgeBleibt(intHuelseAnz) = swEdge
+                            intEdgeBleibt = intEdgeBleibt + 1
+                            ReDim Preserve swEdgeBleibt(intEdgeBleibt)
+                            swEdgeBleibt(intEdgeBleibt) = swEdge
                         Else
                             BolFeatChamferFillet = True
                         End If
@@ -801,7 +796,7 @@ Public Class SolidWorksMacro
 
                     Else
                         swA.WriteLine("  Sw Curve is not line! ************************************************************* ")
-                        swA.WriteLine("bolEdgeBleibt:                           " & bolRadiusBleibt)
+                        swA.WriteLine("bolEdgeBleibt:                           " & bolEdgeBleibt)
                         BolFeatChamferFillet = True
 
                     End If
@@ -822,13 +817,13 @@ Public Class SolidWorksMacro
                         feaChamfer.Edges = swEdgeBleibt
                         feaChamfer.Faces = swFaceBleibt
                         feaChamfer.Loops = swLoopBleibt
-                        BolFeatChamferFillet = feaChamferFillet.ModifyDefinition(feaChamfer, myModelD, Nothing)
+                        BolFeatChamferFillet = feaChamferFillet.ModifyDefinition(feaChamfer, IswModel, Nothing)
 
                     Case "Fillet"
                         sfFillet.Edges = swEdgeBleibt
                         sfFillet.SetFaces(0, Nothing)
                         sfFillet.Loops = Nothing
-                        BolFeatChamferFillet = feaChamferFillet.ModifyDefinition(sfFillet, myModelD, Nothing)
+                        BolFeatChamferFillet = feaChamferFillet.ModifyDefinition(sfFillet, IswModel, Nothing)
 
                 End Select
 
@@ -927,16 +922,12 @@ Public Class SolidWorksMacro
 
             If intKinder > 0 Then
                 Dim dblGroessterDia As Double
-                Dim strwichtigstesDIA As String
                 dblGroessterDia = swWizHole.HoleDiameter
-                strwichtigstesDIA = "HoleDiameter"
                 If swWizHole.TapDrillDiameter > dblGroessterDia Then
                     dblGroessterDia = swWizHole.TapDrillDiameter
-                    strwichtigstesDIA = "TapDrillDiameter"
                 End If
                 If swWizHole.ThruTapDrillDiameter > dblGroessterDia Then
                     dblGroessterDia = swWizHole.ThruTapDrillDiameter
-                    strwichtigstesDIA = "ThruTapDrillDiameter "
                 End If
                 ChildFeatDell(swFeatA:=feaFeat, dblFeatDiaA:=dblGroessterDia, swA:=swA)
             End If
@@ -1112,27 +1103,27 @@ Public Class SolidWorksMacro
                         swA.WriteLine("........................ feaChild: " & ChildFeat.Name & " ..................... DeleteAllRelations ")
 
                         Dim WizHole As IWizardHoleFeatureData2
-                        Dim dblDicke As Double
+                        Dim dblGroessterDia As Double
                         WizHole = ChildFeat.GetDefinition
                         strDiaName = "HoleDiameter"
 
-                        dblDicke = WizHole.HoleDiameter
-                        If WizHole.TapDrillDiameter > dblDicke Then
-                            dblDicke = WizHole.TapDrillDiameter
+                        dblGroessterDia = WizHole.HoleDiameter
+                        If WizHole.TapDrillDiameter > dblGroessterDia Then
+                            dblGroessterDia = WizHole.TapDrillDiameter
                             strDiaName = "TapDrillDiameter"
                         End If
-                        If WizHole.ThruTapDrillDiameter > dblDicke Then
-                            dblDicke = WizHole.ThruTapDrillDiameter
+                        If WizHole.ThruTapDrillDiameter > dblGroessterDia Then
+                            dblGroessterDia = WizHole.ThruTapDrillDiameter
                             strDiaName = "ThruTapDrillDiameter"
                         End If
                         ' Only the parameter holding the child's largest diameter is changed. A
                         ' child with HoleDiameter 0.005 under a parent value of 0.0068 ends with
                         ' HoleDiameter 0.0068; an equal or larger child keeps its value.
-                        If dblDicke < dblFeatDiaA Then
+                        If dblGroessterDia < dblFeatDiaA Then
                             WizHole.AccessSelections((IswModel), Nothing)
-                            If strDiaName = "HoleDiameter" Then WizHole.HoleDiameter = dblFeatDiaA * 1
-                            If strDiaName = "TapDrillDiameter" Then WizHole.TapDrillDiameter = dblFeatDiaA * 1
-                            If strDiaName = "ThruTapDrillDiameter" Then WizHole.ThruTapDrillDiameter = dblFeatDiaA * 1
+                            If strDiaName = "HoleDiameter" Then WizHole.HoleDiameter = dblFeatDiaA
+                            If strDiaName = "TapDrillDiameter" Then WizHole.TapDrillDiameter = dblFeatDiaA
+                            If strDiaName = "ThruTapDrillDiameter" Then WizHole.ThruTapDrillDiameter = dblFeatDiaA
                             ChildFeat.ModifyDefinition(WizHole, IswModel, Nothing)
                             IswModel.EditRebuild3()
                             WizHole.ReleaseSelectionAccess()
