@@ -325,9 +325,9 @@ Public Class SolidWorksMacro
             objRootComp = objConf.GetRootComponent3(True)
             varChilComp = objRootComp.GetChildren
             strConfName = objConf.Name
-            ' Document type 1 is a part and 2 is an assembly. Any other type skips the display
+            ' Only parts and assemblies are handled. Any other document type skips the display
             ' state work.
-            If IswModel.GetType = "1" Then 'Part
+            If IswModel.GetType = swDocumentTypes_e.swDocPART Then 'Part
                 objConf = IswModel.GetActiveConfiguration
                 Dim varDisplStatArr As Object
                 Dim intDisplState As Integer
@@ -350,7 +350,7 @@ Public Class SolidWorksMacro
                         bolSucRet = IswModel.EditRebuild3
                 End Select
             End If
-            If IswModel.GetType = "2" Then 'Assembly
+            If IswModel.GetType = swDocumentTypes_e.swDocASSEMBLY Then 'Assembly
                 objConf = IswModel.GetActiveConfiguration
                 Dim varDisplStatArr As Object
                 Dim intDisplState As Integer
@@ -461,7 +461,8 @@ Public Class SolidWorksMacro
 
                         ' Toolbox part types 1 and 2, or the IsFastener property, put a child in
                         ' the standard list. A patterned one also goes in the pattern list. Only
-                        ' non-standard children of document type 2 count as subassemblies.
+                        ' non-standard children that are assembly documents count as
+                        ' subassemblies.
                         If intToolbox = 1 Or intToolbox = 2 Or boolIsKompFastener Then
                             intNorm = intNorm + 1
                             ReDim Preserve arrNormkompName(intNorm)
@@ -475,7 +476,7 @@ Public Class SolidWorksMacro
                             ReDim Preserve arrAnzeigNamen(intAnzeig)
                             arrAnzeigNamen(intAnzeig) = swChildComp.GetSelectByIDString
                         Else
-                            If intDoc = 2 Then
+                            If intDoc = swDocumentTypes_e.swDocASSEMBLY Then
                                 intUa = intUa + 1
                                 ReDim Preserve arrUAKompName(intUa)
                                 arrUAKompName(intUa) = swChildComp.GetSelectByIDString

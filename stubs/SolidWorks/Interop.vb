@@ -5,6 +5,7 @@ Namespace SolidWorks.Interop.swconst
 
     Public Enum swDocumentTypes_e
         swDocPART = 1
+        swDocASSEMBLY = 2
     End Enum
 
     Public Enum swSuppressionChange_e
